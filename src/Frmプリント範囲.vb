@@ -61,7 +61,7 @@ Public Class Frmプリント範囲
                 intI += 1
             End If
         Next
-        ClientSize = New Drawing.Size(270, 10 + (intI + 1) \ 2 * 24 + 30)
+        ClientSize = New Drawing.Size(270, 10 + ((intI + 1) \ 2) * 24 + 30)
     End Sub
 
 End Class
