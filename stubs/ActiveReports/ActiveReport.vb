@@ -121,8 +121,7 @@ Public Class ActiveReport
     Private Sub PrintSection(ByVal objSection As Section, ByVal dicRow As Dictionary(Of String, Object))
         If Not objSection.Visible Then Exit Sub
         Dim objHeader As GroupHeader = TryCast(objSection, GroupHeader)
-        Dim objFooter As PageFooter = Sections.OfType(Of PageFooter).FirstOrDefault
-        Dim sngFooter As Single = If(objFooter IsNot Nothing AndAlso objFooter.Visible, objFooter.Height, 0)
+        Dim sngFooter As Single = Sections.OfType(Of PageFooter).Where(Function(s) s.Visible).Sum(Function(s) s.Height)
         If mobjPage IsNot Nothing AndAlso
                 ((objHeader IsNot Nothing AndAlso objHeader.NewPage = NewPage.Before) OrElse msngUsed + objSection.Height > msngPrintHeight - sngFooter) Then
             ClosePage(dicRow)
