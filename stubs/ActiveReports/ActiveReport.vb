@@ -73,6 +73,7 @@ Public Class ActiveReport
     Public Sub Run()
         Dim lstHeaders As List(Of GroupHeader) = Sections.OfType(Of GroupHeader).ToList
         Dim lstFooters As List(Of GroupFooter) = Sections.OfType(Of GroupFooter).Reverse.ToList
+        Dim objDetail As Detail = Sections.OfType(Of Detail).First
         Dim lstSums As List(Of TextBox) = Sections.SelectMany(Function(s) s.Controls).OfType(Of TextBox).Where(Function(t) t.SummaryType = SummaryType.SubTotal).ToList
         Dim dicLast As Dictionary(Of String, Object) = Nothing
         Dim intLevel As Integer
@@ -95,7 +96,7 @@ Public Class ActiveReport
             For Each txtSum As TextBox In lstSums
                 txtSum.mdecSum += CDec(dicRow(txtSum.DataField))
             Next
-            PrintSection(Sections.OfType(Of Detail).First, dicRow)
+            PrintSection(objDetail, dicRow)
             dicLast = dicRow
         Loop
         If dicLast IsNot Nothing Then
