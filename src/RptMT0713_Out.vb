@@ -513,11 +513,10 @@ Public Class RptMT0713_Out
             txtBSORI.Visible = False
             txtTSORI.Visible = False
         End If
-        ' The subtotal footer is shown only for the first grouping choice. Otherwise it keeps
-        ' the visibility set in the layout.
+        ' The subtotal footer is shown only for the first grouping choice and hidden otherwise.
         If gintRbnFlag1 = 1 Then
             GrpFSUB.Visible = True
-        ElseIf gintRbnFlag1 = 1 Then
+        Else
             GrpFSUB.Visible = False
         End If
         GrpFTENPO.Visible = True
