@@ -587,7 +587,7 @@ Public Class RptMT0713_Out
     ''' <param name="sender">コントロールを所有するセクション</param>
     ''' <param name="eArgs">イベント引数</param>
     ''' <remarks></remarks>
-    Private Sub RptMt0713_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptMt0713_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
         '--------------------------- 宣言
         'ユーザー設定帳票ヘッダー
