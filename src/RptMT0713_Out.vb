@@ -887,18 +887,18 @@ Public Class RptMT0713_Out
     '--------------------------------------------------------------------------------
     Private Sub sub検索条件設定処理()
 
-        '193  DataTable宣言
+        'DataTable宣言
         Dim dtbTilet As New DataTable
         ' The table is sorted by screen position (POSY), so the header lists conditions in the
         ' order they appear on the print-range form.
         Dim strSortKEY As String = " POSY "
-        '200  行変数宣言
+        '行変数宣言
         Dim i As Integer
 
         'Title情報格納
         Call subdtbTilet_New_Set(dtbTilet)
 
-        '0701 条件格納処理
+        '条件格納処理
         i = -1
         Call Sub検索条件格納(dtbTilet, i)
         '表示順はポジションとする
@@ -1045,7 +1045,7 @@ Public Class RptMT0713_Out
 
             End Select
         End If
-        '201.  ヘッダー情報設定
+        'ヘッダー情報設定
         mintCount = 1
         ' The first two header captions come from header set 4, and which pair is used depends
         ' on the grouping choice. The remaining captions come from header set 1.
@@ -1083,9 +1083,9 @@ Public Class RptMT0713_Out
     '--------------------------------------------------------------------------------
     Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
 
-        '177 DataTableデータクリア
+        'DataTableデータクリア
         dtbtitle.Clear()
-        '178 列追加
+        '列追加
         dtbtitle.Columns.Add("NAME", GetType(String))
         dtbtitle.Columns.Add("POSY", GetType(Integer))
         dtbtitle.Columns.Add("FROM", GetType(String))
@@ -1093,7 +1093,7 @@ Public Class RptMT0713_Out
         ' a case-insensitive match, so both address the same column.
         dtbtitle.Columns.Add("To", GetType(String))
         dtbtitle.Columns.Add("TOFLAG", GetType(Integer))
-        '183 デフォルト値設定
+        'デフォルト値設定
         dtbtitle.Columns("NAME").DefaultValue = ""
         dtbtitle.Columns("POSY").DefaultValue = 0
         dtbtitle.Columns("FROM").DefaultValue = ""
