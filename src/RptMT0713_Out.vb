@@ -592,8 +592,6 @@ Public Class RptMT0713_Out
         '--------------------------- 宣言
         'ユーザー設定帳票ヘッダー
         Dim mintHead As Integer = gdtbMain.Columns.Count
-        '粗利率用変数
-        Dim mdecSoriRITU As Decimal
         '店舗名称取得用フィールド
         Dim mrowENT As DataRow
         '文字列操作用カウント変数
@@ -716,8 +714,7 @@ Public Class RptMT0713_Out
                 ' This is retail sales minus the cost of goods moved out: opening cost plus
                 ' purchase cost plus transfer cost, less actual closing cost. For example, 500
                 ' - (100 + 300 + 50 - 120) = 170.
-                mdecSoriRITU = CDec(.Item("U_UKEI")) - (CDec(.Item("Z_DKEI")) + CDec(.Item("S_DKEI")) + CDec(.Item("I_DKEI")) - CDec(.Item("TA_DKEI")))
-                Fields("SORI").Value = Format(CDec(mdecSoriRITU), "#,##0")
+                Fields("SORI").Value = Format(CDec(.Item("U_UKEI")) - (CDec(.Item("Z_DKEI")) + CDec(.Item("S_DKEI")) + CDec(.Item("I_DKEI")) - CDec(.Item("TA_DKEI"))), "#,##0")
             End If
             '行数増加
             mintI = mintI + 1
@@ -757,7 +754,7 @@ Public Class RptMT0713_Out
         If mdecSori = 0 Or mdecUri_UKRi = 0 Then
             lblSoriRITU.Text = ""
         Else
-            lblSoriRITU.Text = Format(CDec(mdecSori / mdecUri_UKRi), "#0.00%")
+            lblSoriRITU.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
         End If
         '粗利率計算　計算後、フィールドにセットしている為、フィールドから取得する。
         Dim mdecDKEI As Decimal
@@ -773,7 +770,7 @@ Public Class RptMT0713_Out
             If mdecDKEI <= 0 Or mdecUKEI <= 0 Then
                 lblCOST_RATE.Text = ""
             Else
-                lblCOST_RATE.Text = Format(CDec(mdecDKEI / mdecUKEI), "####0.00%")
+                lblCOST_RATE.Text = Format(mdecDKEI / mdecUKEI, "####0.00%")
             End If
         End If
         If gintRbnFlag1 = 1 Then
@@ -818,7 +815,7 @@ Public Class RptMT0713_Out
             If mdecDKEI <= 0 Or mdecUKEI <= 0 Then
                 lblCOST_RATE_SUB.Text = ""
             Else
-                lblCOST_RATE_SUB.Text = Format(CDec(mdecDKEI / mdecUKEI), "####0.00%")
+                lblCOST_RATE_SUB.Text = Format(mdecDKEI / mdecUKEI, "####0.00%")
             End If
         End If
 
@@ -831,7 +828,7 @@ Public Class RptMT0713_Out
         If mdecSori = 0 Or mdecUri_UKRi = 0 Then
             lblSORIRITU_Sub.Text = ""
         Else
-            lblSORIRITU_Sub.Text = Format(CDec(mdecSori / mdecUri_UKRi), "#0.00%")
+            lblSORIRITU_Sub.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
         End If
         mdecSsir_Ukei_Sub = 0
         mdecSsir_Dkei_Sub = 0
@@ -861,7 +858,7 @@ Public Class RptMT0713_Out
             If mdecDKEI <= 0 Or mdecUKEI <= 0 Then
                 lblCOST_RATE_TENPO.Text = ""
             Else
-                lblCOST_RATE_TENPO.Text = Format(CDec(mdecDKEI / mdecUKEI), "####0.00%")
+                lblCOST_RATE_TENPO.Text = Format(mdecDKEI / mdecUKEI, "####0.00%")
             End If
         End If
 
@@ -873,7 +870,7 @@ Public Class RptMT0713_Out
         If mdecSori = 0 Or mdecUri_UKRi = 0 Then
             lblSORIRITU_Tenpo.Text = ""
         Else
-            lblSORIRITU_Tenpo.Text = Format(CDec(mdecSori / mdecUri_UKRi), "#0.00%")
+            lblSORIRITU_Tenpo.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
         End If
 
         mdecSsir_Ukei_Tenpo = 0
