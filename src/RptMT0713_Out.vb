@@ -590,22 +590,12 @@ Public Class RptMT0713_Out
     Private Sub RptMt0713_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
         '--------------------------- 宣言
-        'ユーザー設定帳票ヘッダー
-        Dim mintHead As Integer = gdtbMain.Columns.Count
         '店舗名称取得用フィールド
         Dim mrowENT As DataRow
-        '文字列操作用カウント変数
-        Dim intCnt As Integer
         '配列変数宣言
         Dim objKEY() As Object
-        Dim objKEY_D() As Object
-        Dim objKEY_S() As Object
 
         objKEY = New Object(0) {}
-        objKEY_D = New Object(0) {}
-        objKEY_S = New Object(0) {}
-
-        intCnt = 0
 
         '最終行判定
         If mintI > mintDitailMax - 1 Then
