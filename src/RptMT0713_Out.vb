@@ -22,7 +22,7 @@ Public Class RptMT0713_Out
     ''' This is the stripe counter for detail rows. DataInitialize and every subtotal footer
     ''' reset it.
     ''' </summary>
-    Private i As Integer = 1
+    Private mintStripe As Integer = 1
 
 
     '行カウント用変数
@@ -562,7 +562,7 @@ Public Class RptMT0713_Out
         Me.Fields.Add("STOTAL_DKEI")
 
         '初期処理
-        i = 0
+        mintStripe = 0
         mintPage = 0
         mintGyo = 0
         mbln1LinePrint = True
@@ -727,13 +727,13 @@ Public Class RptMT0713_Out
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail.Format
 
         Dim mdecSori As Decimal
-        Dim mdecUri_UKRi As Decimal
+        Dim mdecUri_Ukei As Decimal
 
         mdecSori = CDec(lblURI_UKEI.Text) - CDec(lblURI_DKEI.Text)
         ' The divisor is always retail sales (URI_UKEI), including when the retail rows are
         ' hidden. CDec parses the text that Format wrote under the same culture, so the group
         ' separators read back, but blank text would throw.
-        mdecUri_UKRi = CDec(lblURI_UKEI.Text)
+        mdecUri_Ukei = CDec(lblURI_UKEI.Text)
 
         ' The margin amount is taken from the SORI field, so the rate follows whichever margin
         ' formula FetchData chose through gint粗利率タイプ. For example, SORI 170 over retail sales
@@ -741,10 +741,10 @@ Public Class RptMT0713_Out
         mdecSori = CDec(lblSORI.Text)
         ' The rate is left blank when either value is zero, which also keeps the division from
         ' failing on zero sales.
-        If mdecSori = 0 Or mdecUri_UKRi = 0 Then
+        If mdecSori = 0 Or mdecUri_Ukei = 0 Then
             lblSoriRITU.Text = ""
         Else
-            lblSoriRITU.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
+            lblSoriRITU.Text = Format(mdecSori / mdecUri_Ukei, "#0.00%")
         End If
         '粗利率計算　計算後、フィールドにセットしている為、フィールドから取得する。
         Dim mdecDKEI As Decimal
@@ -772,14 +772,14 @@ Public Class RptMT0713_Out
         ElseIf gintRbnFlag2 = 1 Then
             Detail.AddBookmark("(店舗：" & Me.lblTENPO.Text & ")" & Me.lblTENPONM.Text & "\" & "(ﾒｰｶｰ：" & Me.lblCD.Text & ")" & Me.lblNM.Text)
         End If
-        ' Rows alternate White and WhiteSmoke by the count i. Both DataInitialize and each
+        ' Rows alternate White and WhiteSmoke by mintStripe. Both DataInitialize and each
         ' subtotal footer reset the count to 0.
-        If i Mod 2 = 0 Then
+        If mintStripe Mod 2 = 0 Then
             Me.Detail.BackColor = System.Drawing.Color.White
         Else
             Me.Detail.BackColor = System.Drawing.Color.WhiteSmoke
         End If
-        i = i + 1
+        mintStripe = mintStripe + 1
 
     End Sub
 
@@ -790,7 +790,7 @@ Public Class RptMT0713_Out
     Private Sub GrpFSUB_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrpFSUB.Format
 
         Dim mdecSori As Decimal
-        Dim mdecUri_UKRi As Decimal
+        Dim mdecUri_Ukei As Decimal
         Dim mdecDKEI As Decimal
         Dim mdecUKEI As Decimal
 
@@ -813,18 +813,18 @@ Public Class RptMT0713_Out
         ' sales. For example, 340 / 1,000 prints "34.00%". It is blank when either value is
         ' zero.
         mdecSori = CDec(lblURI_UKEI_SUB.Text) - CDec(lblURI_DKEI_SUB.Text)
-        mdecUri_UKRi = CDec(lblURI_UKEI_SUB.Text)
+        mdecUri_Ukei = CDec(lblURI_UKEI_SUB.Text)
         mdecSori = CDec(txtBSORI.Text)
-        If mdecSori = 0 Or mdecUri_UKRi = 0 Then
+        If mdecSori = 0 Or mdecUri_Ukei = 0 Then
             lblSORIRITU_Sub.Text = ""
         Else
-            lblSORIRITU_Sub.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
+            lblSORIRITU_Sub.Text = Format(mdecSori / mdecUri_Ukei, "#0.00%")
         End If
         mdecSsir_Ukei_Sub = 0
         mdecSsir_Dkei_Sub = 0
         ' Resetting the stripe counter makes the first detail row after every subtotal print
         ' white, because an even count selects White.
-        i = 0
+        mintStripe = 0
     End Sub
 
     ''' <summary>
@@ -836,7 +836,7 @@ Public Class RptMT0713_Out
 
         '粗利率計算　計算後、フィールドにセットしている為、フィールドから取得する。
         Dim mdecSori As Decimal
-        Dim mdecUri_UKRi As Decimal
+        Dim mdecUri_Ukei As Decimal
         Dim mdecDKEI As Decimal
         Dim mdecUKEI As Decimal
         '売価
@@ -855,12 +855,12 @@ Public Class RptMT0713_Out
         ' The store margin rate is txtTSORI over the store's retail sales, under the same zero
         ' rule as the detail and subtotal rows.
         mdecSori = CDec(lblURI_UKEI_TENPO.Text) - CDec(lblURI_DKEI_TENPO.Text)
-        mdecUri_UKRi = CDec(lblURI_UKEI_TENPO.Text)
+        mdecUri_Ukei = CDec(lblURI_UKEI_TENPO.Text)
         mdecSori = CDec(txtTSORI.Text)
-        If mdecSori = 0 Or mdecUri_UKRi = 0 Then
+        If mdecSori = 0 Or mdecUri_Ukei = 0 Then
             lblSORIRITU_Tenpo.Text = ""
         Else
-            lblSORIRITU_Tenpo.Text = Format(mdecSori / mdecUri_UKRi, "#0.00%")
+            lblSORIRITU_Tenpo.Text = Format(mdecSori / mdecUri_Ukei, "#0.00%")
         End If
 
         mdecSsir_Ukei_Tenpo = 0
